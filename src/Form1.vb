@@ -51,6 +51,7 @@ Public Class Form1
         If TagData Is Nothing Then
             Grp.AddTag(tagId)
         End If
+        If rGrp.Tag(tagId) Is Nothing Then rGrp.AddTag(tagId)
 
         TagData = Grp.Tag(tagId)
         ' A tag the group could not add comes back as Nothing, so Read and Write stay disabled.

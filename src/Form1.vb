@@ -87,6 +87,7 @@ Public Class Form1
             Catch err As Exception
                 ' Leaving Svr as Nothing keeps Connect retryable.
                 Svr = Nothing
+                MessageBox.Show(err.Message)
                 Exit Sub
             End Try
 
@@ -106,6 +107,7 @@ Public Class Form1
             Catch err As Exception
                 ' Browse or group setup failed, so the open connection is closed and Svr cleared
                 ' to allow a retry.
+                If Not ReadWriteGroup Is Nothing Then ReadWriteGroup.Dispose()
                 Svr.Disconnect()
                 Svr = Nothing
                 Exit Sub
@@ -185,8 +187,8 @@ Public Class Form1
             OPCitemId = TagTree.TagName(node)
             TagReadWrite(ReadWriteGroup, AsyncRefrGroup, TagTree, OPCitemId)
 
-            btnRead.Enabled = True
-            btnWrite.Enabled = True
+            btnRead.Enabled = Not TagData Is Nothing
+            btnWrite.Enabled = Not TagData Is Nothing
 
         End If
 

@@ -72,7 +72,13 @@ Public Class Form1Tests
 
     <Fact>
     Public Sub ConnectWithNoServerStaysDisconnectedAndCanBeTriedAgain()
-        Using form As Form1 = Shown()
+        Using form As Form1 = Shown(), closer As New Timer With {.Interval = 100}
+            ' Closes the message box that tells why Connect failed.
+            AddHandler closer.Tick, Sub()
+                                        Dim box As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f IsNot form)
+                                        If box IsNot Nothing Then closer.Stop() : box.Close()
+                                    End Sub
+            closer.Start()
             Environment.SetEnvironmentVariable("OPC_STANDIN_ITEMS", "no-such-items.txt")
             Try
                 form.btnConnect.PerformClick()
@@ -97,6 +103,9 @@ Public Class Form1Tests
             Pick(form, "Digital.Alarm")
             Assert.Equal("Digital.Alarm", form.tbTagId.Text)
             Assert.True(form.btnRead.Enabled And form.btnWrite.Enabled)
+            form.tvTags.Nodes("Digital").Nodes.Add("Gone", "Gone").Tag = "Digital.Gone"
+            Pick(form, "Digital.Gone")
+            Assert.False(form.btnRead.Enabled Or form.btnWrite.Enabled)
         End Using
     End Sub
 

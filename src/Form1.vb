@@ -61,9 +61,6 @@ Public Class Form1
             Exit Sub
         End If
 
-        Dim vValue As Object
-        vValue = TagData.OpcIRslt.DataValue
-
         btnRead.Enabled = True
         btnWrite.Enabled = True
 

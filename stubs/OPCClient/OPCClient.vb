@@ -29,10 +29,6 @@ Namespace ICPDAS.OPCDA
         Public HandleClient As Integer
     End Class
 
-    Public Class OPCItemResult
-        Public DataValue As Object
-    End Class
-
     ' An item's state as a read or a data change reports it; TimeStamp is a FILETIME.
     Public Class ICPDAS_OPCTagState
         Public HandleClient As Integer
@@ -98,14 +94,12 @@ Namespace ICPDAS.OPC.NET
 
     Public Class TagDef
         Public ReadOnly OpcIDef As OPCItemDef
-        Public ReadOnly OpcIRslt As OPCItemResult
         Friend ReadOnly Item As StandInItem
         Friend Reported As ICPDAS_OPCTagState
 
         Friend Sub New(ByVal item As StandInItem, ByVal handle As Integer)
             Me.Item = item
             OpcIDef = New OPCItemDef With {.TagID = item.ID, .HandleClient = handle}
-            OpcIRslt = New OPCItemResult With {.DataValue = item.Value}
         End Sub
 
         Friend Function State() As ICPDAS_OPCTagState

@@ -230,11 +230,9 @@ Public Class Form1
         ' This cache read runs before the write, so the quality and timestamp shown below belong
         ' to the value held before the write.
         vres = Grp.Read(OPCDATASOURCE.OPC_DS_CACHE, TagData, vtstate)
-        Dim vextValue As Object
         Dim writeres As Integer
         ' The typed text is passed as a String.
-        vextValue = tbWriteValue.Text
-        writeres = Grp.Write(TagData, vextValue)
+        writeres = Grp.Write(TagData, tbWriteValue.Text)
         tbReadValue.Clear()
 
         If ICPDAS.OPC.HRESULTS.Succeeded(writeres) = False Then
